@@ -96,6 +96,7 @@ Public Class ImportFailuresPageTests
         Assert.Contains("test import '&quot;3&quot; &amp; 4' errors", page)
         Dim refused As HttpResponseMessage = Await site.Client.GetAsync(site.Url & "?Failures=" & Uri.EscapeDataString("<b>2</b>"))
         Assert.Equal(HttpStatusCode.InternalServerError, refused.StatusCode)
+        Assert.Contains("HttpRequestValidationException", Await refused.Content.ReadAsStringAsync())
     End Function
 
     <Fact>
