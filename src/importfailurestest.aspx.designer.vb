@@ -186,7 +186,6 @@ Namespace ASP
 
         Public Sub BindImportDate(sender As Object, e As EventArgs)
             Dim target As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
-            Dim item As GridItem = CType(target.BindingContainer, GridItem)
             target.SetDataBoundString(0, Convert.ToString(Me.Eval("ImportDate"), Globalization.CultureInfo.CurrentCulture))
         End Sub
 
@@ -210,7 +209,6 @@ Namespace ASP
 
         Public Sub BindImportTable(sender As Object, e As EventArgs)
             Dim target As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
-            Dim item As GridItem = CType(target.BindingContainer, GridItem)
             target.SetDataBoundString(0, Convert.ToString(HttpUtility.HtmlEncode(Me.Eval("ImportTable")), Globalization.CultureInfo.CurrentCulture))
         End Sub
 
@@ -234,7 +232,6 @@ Namespace ASP
 
         Public Sub BindDescription(sender As Object, e As EventArgs)
             Dim target As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
-            Dim item As GridItem = CType(target.BindingContainer, GridItem)
             target.SetDataBoundString(0, Convert.ToString(HttpUtility.HtmlEncode(Me.Eval("Description")), Globalization.CultureInfo.CurrentCulture))
         End Sub
 

@@ -54,13 +54,6 @@ Namespace Telerik.Web.UI
         Inherits Control
     End Class
 
-    Public Class GridItem
-        Inherits GridViewRow
-        Public Sub New(rowIndex As Integer, dataItemIndex As Integer, rowType As DataControlRowType, rowState As DataControlRowState)
-            MyBase.New(rowIndex, dataItemIndex, rowType, rowState)
-        End Sub
-    End Class
-
     Public Class GridTemplateColumn
         Inherits TemplateField
         Public Property DataField As String
@@ -171,9 +164,5 @@ Namespace Telerik.Web.UI
             ViewState("SortOrder") = order
             Rebind()
         End Sub
-
-        Protected Overrides Function CreateRow(rowIndex As Integer, dataSourceIndex As Integer, rowType As DataControlRowType, rowState As DataControlRowState) As GridViewRow
-            Return New GridItem(rowIndex, dataSourceIndex, rowType, rowState)
-        End Function
     End Class
 End Namespace
