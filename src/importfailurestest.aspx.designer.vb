@@ -209,7 +209,7 @@ Namespace ASP
 
         Public Sub BindImportTable(sender As Object, e As EventArgs)
             Dim target As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
-            target.SetDataBoundString(0, Convert.ToString(HttpUtility.HtmlEncode(Me.Eval("ImportTable")), Globalization.CultureInfo.CurrentCulture))
+            target.SetDataBoundString(0, HttpUtility.HtmlEncode(Me.Eval("ImportTable")))
         End Sub
 
         Private Function BuildImportTableColumn() As GridTemplateColumn
@@ -232,7 +232,7 @@ Namespace ASP
 
         Public Sub BindDescription(sender As Object, e As EventArgs)
             Dim target As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
-            target.SetDataBoundString(0, Convert.ToString(HttpUtility.HtmlEncode(Me.Eval("Description")), Globalization.CultureInfo.CurrentCulture))
+            target.SetDataBoundString(0, HttpUtility.HtmlEncode(Me.Eval("Description")))
         End Sub
 
         Private Function BuildDescriptionColumn() As GridTemplateColumn
